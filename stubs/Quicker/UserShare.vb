@@ -3,8 +3,6 @@
 ' comes from QUICKER_SHARE, else UserShare.dat in the working directory. Modbus No. n is the
 ' 16-bit little-endian word at byte 2n; a Long or a Float at n takes bytes 2n to 2n+3; a coil
 ' at n is byte 2n. A number never written reads 0.
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Public Class UserShare
 

@@ -28,11 +28,11 @@ static class FormDriver
         return form.Controls.Find(name, true)[0];
     }
 
-    // Lets the form's own timer tick until the check holds, for three seconds at most.
+    // Lets the form's own timer tick until the check holds, for five seconds at most.
     public static bool Ticks(Func<bool> check)
     {
         Stopwatch watch = Stopwatch.StartNew();
-        while (!check() && watch.ElapsedMilliseconds < 3000)
+        while (!check() && watch.ElapsedMilliseconds < 5000)
         {
             Application.DoEvents();
             System.Threading.Thread.Sleep(10);

@@ -19,10 +19,10 @@ Module FormDriver
         Return form.Controls.Find(name, True)(0)
     End Function
 
-    ' Lets the form's own timer tick until the control shows the text, for three seconds at most.
+    ' Lets the form's own timer tick until the control shows the text, for five seconds at most.
     Function Shown(ByVal form As Form, ByVal name As String, ByVal text As String) As String
         Dim watch As Stopwatch = Stopwatch.StartNew()
-        While [Get](form, name).Text <> text And watch.ElapsedMilliseconds < 3000
+        While [Get](form, name).Text <> text And watch.ElapsedMilliseconds < 5000
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While

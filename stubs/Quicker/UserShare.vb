@@ -14,8 +14,9 @@ Public Class UserShare
 
     Private Shared Function ReadBytes(ByVal no As UShort, ByVal count As Integer) As Byte()
         Dim data(3) As Byte
-        If File.Exists(TablePath()) Then
-            Using fs As New FileStream(TablePath(), FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+        Dim path As String = TablePath()
+        If File.Exists(path) Then
+            Using fs As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 fs.Seek(2L * no, SeekOrigin.Begin)
                 fs.Read(data, 0, count)
             End Using

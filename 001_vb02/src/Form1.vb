@@ -146,7 +146,7 @@ Public Class Form1
 
     ' return 1 -> success(it's ok), 0 -> fail
     Private Function check_87024(ByVal float_val As Single) As Byte
-        If (float_val > 10) Or (float_val < -10) Then
+        If (float_val > 10) Or (float_val < -10) Or Single.IsNaN(float_val) Then
             ' error
             MsgBox("Value should be between -10.0 to +10.0 !")
             Return 0

@@ -160,7 +160,7 @@ namespace wp_CSharp02
 		private byte check_87024(float float_val)
 		{
 			byte result;
-			if (float_val > 10f || float_val < -10f)
+			if (float_val > 10f || float_val < -10f || float.IsNaN(float_val))
 			{
 				MessageBox.Show("Value should be between -10.0 to +10.0 !");
 				result = 0;

@@ -69,6 +69,7 @@ Public Class Form1Tests
     <InlineData("abc", "Wrong value !")>
     <InlineData("10.5", Range)>
     <InlineData("-10.5", Range)>
+    <InlineData("NaN", Range)>
     Public Sub Bad_value_shows_message_and_writes_nothing(ByVal text As String, ByVal message As String)
         Using form As vb02.Form1 = Open()
             SetReg(2, 1234)

@@ -85,6 +85,7 @@ public class Form1Tests
     [InlineData("abc", "Wrong value !")]
     [InlineData("10.5", Range)]
     [InlineData("-10.5", Range)]
+    [InlineData("NaN", Range)]
     public void Bad_value_shows_message_and_writes_nothing(string text, string message)
     {
         using (Form1 form = Open<Form1>())

@@ -22,11 +22,11 @@ namespace wp_CSharp02
 			float result;
 			if (val >= 0)
 			{
-				result = (float)Convert.ToSingle(val) * 10f / 32767f;
+				result = Convert.ToSingle(val) * 10f / 32767f;
 			}
 			else
 			{
-				result = (float)Convert.ToSingle(val) * 10f / 32768f;
+				result = Convert.ToSingle(val) * 10f / 32768f;
 			}
 			return result;
 		}
@@ -35,13 +35,13 @@ namespace wp_CSharp02
 		private float convert_87024_1(short val)
 		{
 			float result;
-			if ((int)val >= 0)
+			if (val >= 0)
 			{
-				result = (float)Convert.ToSingle(val) * 10f / 32767f;
+				result = Convert.ToSingle(val) * 10f / 32767f;
 			}
 			else
 			{
-				result = (float)Convert.ToSingle(val) * 10f / 32768f;
+				result = Convert.ToSingle(val) * 10f / 32768f;
 			}
 			return result;
 		}
@@ -120,26 +120,26 @@ namespace wp_CSharp02
 			if (dot_num > 6) { dot_num = 6; }
 			string text = float_val.ToString();
 			string result;
-			short num = (short)text.Length;
-			short num2 = -1;
-			for (int i = 0; i < (int)num; i++)
+			short len_temp = (short)text.Length;
+			short dot_pos = -1;
+			for (int i = 0; i < len_temp; i++)
 			{
 				if (text.Substring(i, 1) == ".")
 				{
-					num2 = (short)i;
+					dot_pos = (short)i;
 				}
 			}
-			if (num2 != -1)
+			if (dot_pos != -1)
 			{
-				if ((int)num2 < text.Length - (int)dot_num)
+				if (dot_pos < text.Length - dot_num)
 				{
-					result = text.Substring(0, (int)(num2 + 1) + (int)dot_num);
+					result = text.Substring(0, dot_pos + 1 + dot_num);
 				}
 				else
 				{
-					num = (short)(((int)num2 + 1 + (int)dot_num) - text.Length);
+					len_temp = (short)(dot_pos + 1 + dot_num - text.Length);
 					result = text;
-					for (int i = 0; i < (int)num; i++)
+					for (int i = 0; i < len_temp; i++)
 					{
 						result += "0";
 					}
@@ -148,7 +148,7 @@ namespace wp_CSharp02
 			else
 			{
 				result = float_val.ToString() + ".";
-				for (int i = 0; i < (int)dot_num; i++)
+				for (int i = 0; i < dot_num; i++)
 				{
 					result += "0";
 				}

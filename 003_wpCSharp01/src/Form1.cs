@@ -20,11 +20,11 @@ namespace wp_CSharp01
         {
             int val;
             // Combo items "1" to "3" sit at indices 0 to 2, so index 2 becomes mode 3.
-            val = Convert.ToInt32(ComboBox1.SelectedIndex+1);
+            val = ComboBox1.SelectedIndex+1;
 
             // Register 21 holds the shared mode; Form1_Load reads the same register to restore the
             // selection.
-            UserShare.UserSetReg_Long(Convert.ToUInt16(21), out val);
+            UserShare.UserSetReg_Long(21, out val);
 
 
         }
@@ -34,43 +34,43 @@ namespace wp_CSharp01
 
             // Coils 1 to 4 are the outputs with buttons: 0x00 switches one off and 0x01 switches
             // it on.
-            UserShare.UserSetCoil(Convert.ToUInt16(4), 0x00);
+            UserShare.UserSetCoil(4, 0x00);
 
         }
 
         private void OFF_03_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(3), 0x00);
+            UserShare.UserSetCoil(3, 0x00);
         }
 
         private void OFF_02_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(2), 0x00);
+            UserShare.UserSetCoil(2, 0x00);
         }
 
         private void OFF_01_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(1), 0x00);
+            UserShare.UserSetCoil(1, 0x00);
         }
 
         private void ON_04_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(4), 0x01);
+            UserShare.UserSetCoil(4, 0x01);
         }
 
         private void ON_03_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(3), 0x01);
+            UserShare.UserSetCoil(3, 0x01);
         }
 
         private void ON_02_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(2), 0x01);
+            UserShare.UserSetCoil(2, 0x01);
         }
 
         private void ON_01_Click(object sender, EventArgs e)
         {
-            UserShare.UserSetCoil(Convert.ToUInt16(1), 0x01);
+            UserShare.UserSetCoil(1, 0x01);
         }
 
         private void Form1_Load(object sender, EventArgs e)
@@ -81,7 +81,7 @@ namespace wp_CSharp01
             timer1.Enabled = true;
 
             int val;
-            UserShare.UserGetReg_Long(Convert.ToUInt16(21), out val);
+            UserShare.UserGetReg_Long(21, out val);
             // Only modes 1 to 3 have combo items; any other stored value leaves the selection
             // empty.
             if ((val >= 1) && (val <= 3))
@@ -107,7 +107,7 @@ namespace wp_CSharp01
 
             byte[] _Data={0x00};
 
-            UserShare.UserGetCoil(Convert.ToUInt16(1), out _Data[0]);
+            UserShare.UserGetCoil(1, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO1.BackColor = Color.LightGreen;
@@ -117,7 +117,7 @@ namespace wp_CSharp01
                 PanelDO1.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(2), out _Data[0]);
+            UserShare.UserGetCoil(2, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO2.BackColor = Color.LightGreen;
@@ -127,7 +127,7 @@ namespace wp_CSharp01
                 PanelDO2.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(3), out _Data[0]);
+            UserShare.UserGetCoil(3, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO3.BackColor = Color.LightGreen;
@@ -137,7 +137,7 @@ namespace wp_CSharp01
                 PanelDO3.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(4), out _Data[0]);
+            UserShare.UserGetCoil(4, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO4.BackColor = Color.LightGreen;
@@ -147,7 +147,7 @@ namespace wp_CSharp01
                 PanelDO4.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(5), out _Data[0]);
+            UserShare.UserGetCoil(5, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO5.BackColor = Color.LightGreen;
@@ -157,7 +157,7 @@ namespace wp_CSharp01
                 PanelDO5.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(6), out _Data[0]);
+            UserShare.UserGetCoil(6, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO6.BackColor = Color.LightGreen;
@@ -167,7 +167,7 @@ namespace wp_CSharp01
                 PanelDO6.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(7), out _Data[0]);
+            UserShare.UserGetCoil(7, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO7.BackColor = Color.LightGreen;
@@ -177,7 +177,7 @@ namespace wp_CSharp01
                 PanelDO7.BackColor = Color.DarkGreen;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(8), out _Data[0]);
+            UserShare.UserGetCoil(8, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDO8.BackColor = Color.LightGreen;
@@ -201,7 +201,7 @@ namespace wp_CSharp01
 
             byte[] _Data = { 0x00 };
 
-            UserShare.UserGetCoil(Convert.ToUInt16(9), out _Data[0]);
+            UserShare.UserGetCoil(9, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI1.BackColor = Color.Red;
@@ -211,7 +211,7 @@ namespace wp_CSharp01
                 PanelDI1.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(10), out _Data[0]);
+            UserShare.UserGetCoil(10, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI2.BackColor = Color.Red;
@@ -221,7 +221,7 @@ namespace wp_CSharp01
                 PanelDI2.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(11), out _Data[0]);
+            UserShare.UserGetCoil(11, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI3.BackColor = Color.Red;
@@ -231,7 +231,7 @@ namespace wp_CSharp01
                 PanelDI3.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(12), out _Data[0]);
+            UserShare.UserGetCoil(12, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI4.BackColor = Color.Red;
@@ -241,7 +241,7 @@ namespace wp_CSharp01
                 PanelDI4.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(13), out _Data[0]);
+            UserShare.UserGetCoil(13, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI5.BackColor = Color.Red;
@@ -251,7 +251,7 @@ namespace wp_CSharp01
                 PanelDI5.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(14), out _Data[0]);
+            UserShare.UserGetCoil(14, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI6.BackColor = Color.Red;
@@ -261,7 +261,7 @@ namespace wp_CSharp01
                 PanelDI6.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(15), out _Data[0]);
+            UserShare.UserGetCoil(15, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI7.BackColor = Color.Red;
@@ -271,7 +271,7 @@ namespace wp_CSharp01
                 PanelDI7.BackColor = Color.DarkRed;
             }
 
-            UserShare.UserGetCoil(Convert.ToUInt16(16), out _Data[0]);
+            UserShare.UserGetCoil(16, out _Data[0]);
             if (_Data[0] == 0x01)
             {
                 PanelDI8.BackColor = Color.Red;

@@ -94,15 +94,15 @@ namespace wp_CSharp02
 			int val;
 			// Registers 9 to 12 hold the four input channels and register 1 holds output channel
 			// 1. Each holds a signed 16-bit code.
-			global::Quicker.UserShare.UserGetReg_Short(Convert.ToUInt16(9), out val);
+			global::Quicker.UserShare.UserGetReg_Short(9, out val);
 			this.AI_Value1.Text = this.float_str1(this.convert_8017((short)val), 3);
-			global::Quicker.UserShare.UserGetReg_Short(Convert.ToUInt16(10), out val);
+			global::Quicker.UserShare.UserGetReg_Short(10, out val);
 			this.AI_Value2.Text = this.float_str1(this.convert_8017((short)val), 3);
-			global::Quicker.UserShare.UserGetReg_Short(Convert.ToUInt16(11), out val);
+			global::Quicker.UserShare.UserGetReg_Short(11, out val);
 			this.AI_Value3.Text = this.float_str1(this.convert_8017((short)val), 3);
-			global::Quicker.UserShare.UserGetReg_Short(Convert.ToUInt16(12), out val);
+			global::Quicker.UserShare.UserGetReg_Short(12, out val);
 			this.AI_Value4.Text = this.float_str1(this.convert_8017((short)val), 3);
-			global::Quicker.UserShare.UserGetReg_Short(Convert.ToUInt16(1), out val);
+			global::Quicker.UserShare.UserGetReg_Short(1, out val);
 			this.AO_Value1.Text = this.float_str1(this.convert_87024_1((short)val), 2);
 		}
 
@@ -192,7 +192,7 @@ namespace wp_CSharp02
 				{
 					int val = this.convert_87024(this.temp_single);
 					// Registers 2 to 4 map to output channels 2 to 4.
-					global::Quicker.UserShare.UserSetReg_Short(Convert.ToUInt16(4), out val);
+					global::Quicker.UserShare.UserSetReg_Short(4, out val);
 				}
 			}
 		}
@@ -215,7 +215,7 @@ namespace wp_CSharp02
 				if (0 != this.check_87024(this.temp_single))
 				{
 					int val = this.convert_87024(this.temp_single);
-					global::Quicker.UserShare.UserSetReg_Short(Convert.ToUInt16(3), out val);
+					global::Quicker.UserShare.UserSetReg_Short(3, out val);
 				}
 			}
 		}
@@ -238,7 +238,7 @@ namespace wp_CSharp02
 				if (0 != this.check_87024(this.temp_single))
 				{
 					int val = this.convert_87024(this.temp_single);
-					global::Quicker.UserShare.UserSetReg_Short(Convert.ToUInt16(2), out val);
+					global::Quicker.UserShare.UserSetReg_Short(2, out val);
 				}
 			}
 		}

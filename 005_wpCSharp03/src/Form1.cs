@@ -268,11 +268,11 @@ namespace wp_CSharp03
 			int local_int;
 			float local_flt;
 			/* Modbus No. is starting from 1 */
-			Quicker.UserShare.UserGetReg_Long( Convert.ToUInt16(1), out local_int);
+			Quicker.UserShare.UserGetReg_Long( 1, out local_int);
 			long_val.Text = local_int.ToString();
-			Quicker.UserShare.UserGetReg_Float( Convert.ToUInt16(3), out local_flt);
+			Quicker.UserShare.UserGetReg_Float( 3, out local_flt);
 			float_val.Text = local_flt.ToString();
-			Quicker.UserShare.UserGetReg_Long( Convert.ToUInt16(5), out local_int);
+			Quicker.UserShare.UserGetReg_Long( 5, out local_int);
 			timer_val.Text = local_int.ToString();
 		}	
 		
